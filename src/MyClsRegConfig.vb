@@ -2,7 +2,8 @@ Imports Microsoft.Win32
 
 ''' <summary>
 ''' The program's own settings, kept as values of HKCU\Software\[Company]\Advanced System Cleaner,
-''' the key that MyClsRegister reads the registration from.
+''' the key that MyClsRegister reads the registration from. The key is left open: Mono's registry
+''' marks every handle of a key deleted once one of them is closed, and MyClsRegister holds one.
 ''' </summary>
 Public Class MyClsRegConfig
     Public Shared ReadOnly KeyPath As String = "Software\" & ainfo.Company & "\Advanced System Cleaner"
@@ -13,13 +14,10 @@ Public Class MyClsRegConfig
     Public Shared Function ReadRegConfig(ByVal strName As String) As String
         Dim RK As RegistryKey = Registry.CurrentUser.OpenSubKey(KeyPath)
         If RK Is Nothing Then Return ""
-        ReadRegConfig = CStr(RK.GetValue(strName, ""))
-        RK.Close()
+        Return CStr(RK.GetValue(strName, ""))
     End Function
 
     Public Shared Sub WriteRegConfig(ByVal strName As String, ByVal strValue As String)
-        Dim RK As RegistryKey = Registry.CurrentUser.CreateSubKey(KeyPath)
-        RK.SetValue(strName, strValue)
-        RK.Close()
+        Registry.CurrentUser.CreateSubKey(KeyPath).SetValue(strName, strValue)
     End Sub
 End Class
