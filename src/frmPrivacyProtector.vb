@@ -234,4 +234,13 @@ Public Class frmPrivacyProtector
         btnExpandAll.Text = "Collapse All"
     End Sub
 
+    Private Sub frmPrivacyProtector_Closed(ByVal sender As Object, ByVal e As EventArgs)
+        ' Save each entry's check, so that Load shows it again next time.
+        For Each eachItem In TreeListView1.Items
+            For Each eachSubItem In eachItem.Items
+                objMyClsPrivacyProtector.Item(eachSubItem.Text) = eachSubItem.Checked
+            Next
+        Next
+    End Sub
+
 End Class
