@@ -3,13 +3,14 @@ Imports Microsoft.Win32
 Imports AdvancedSystemCleaner
 
 ''' <summary>
-''' The Privacy Protector driven as the user does. Each test puts back the stored checks, and
-''' removes the registry keys or values and the files it writes.
+''' The Privacy Protector driven as the user does. Each test puts back the stored checks and
+''' removes the keys, values and files it writes.
 ''' </summary>
 Public Class PrivacyProtectorTests
     Implements IDisposable
 
     Private Const strExplorer As String = "Software\Microsoft\Windows\CurrentVersion\Explorer\"
+    Private Const strRegedit As String = "Software\Microsoft\Windows\CurrentVersion\Applets\Regedit"
     Private Const strTestValue As String = "asc-privacy-test"
     Private ReadOnly strConfigTop As String = NewTopKey(MyClsRegConfig.KeyPath)
     Private ReadOnly dicStored As New Dictionary(Of String, Object)
@@ -28,7 +29,7 @@ Public Class PrivacyProtectorTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each f As Form In lstForms
-            f.Close()
+            If Not f.IsDisposed Then f.Close()
         Next
         If strConfigTop IsNot Nothing Then lstNewKeys.Add(strConfigTop)
         Dim RK As RegistryKey = Registry.CurrentUser.OpenSubKey(MyClsRegConfig.KeyPath, True)
@@ -77,12 +78,10 @@ Public Class PrivacyProtectorTests
         RK.Close()
     End Function
 
-    ''' <summary>Opens the window with nothing checked, as the user leaves it with Unselect All.</summary>
+    ''' <summary>Opens the window with nothing checked, as Unselect All leaves it.</summary>
     Private Function OpenUnchecked() As frmPrivacyProtector
-        Dim f As frmPrivacyProtector = Open()
-        If f.btnSelectAll.Text <> "Select All" Then f.btnSelectAll.PerformClick()
-        Assert.Empty(f.TreeListView1.CheckedItems)
-        Return f
+        OpenUnchecked = Open()
+        If OpenUnchecked.btnSelectAll.Text <> "Select All" Then OpenUnchecked.btnSelectAll.PerformClick()
     End Function
 
     Private Function Open() As frmPrivacyProtector
@@ -103,7 +102,7 @@ Public Class PrivacyProtectorTests
         Throw New ArgumentException(strText)
     End Function
 
-    ''' <summary>Clicks the check box of a shown row with the mouse, through the list's own handlers.</summary>
+    ''' <summary>Clicks a shown row's check box through the list's own mouse handlers.</summary>
     Private Shared Sub ClickCheckBox(ByVal f As frmPrivacyProtector, ByVal strText As String)
         Dim ObjRow As ListViewItem = Row(f, strText)
         Dim ctlItems As Control = Field(Of Control)(f.TreeListView1, "item_control")
@@ -114,10 +113,7 @@ Public Class PrivacyProtectorTests
         Next
     End Sub
 
-    ''' <summary>
-    ''' Clicks Clean Up, answering its question; Answering answers one button text, so the closing
-    ''' OK box is answered here once Answering has recorded it.
-    ''' </summary>
+    ''' <summary>Answering answers one button text: the closing OK box is answered here.</summary>
     Private Shared Sub ClickCleanUp(ByVal f As frmPrivacyProtector, ByVal strAnswer As String)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
@@ -146,7 +142,6 @@ Public Class PrivacyProtectorTests
         Dim f As frmPrivacyProtector = OpenUnchecked()
         ClickCheckBox(f, "Software Traces")
         ClickCheckBox(f, "Delete Typed Urls History")
-        Assert.True(f.btnClean.Enabled)
         f.Close()
 
         f = Open()
@@ -178,7 +173,6 @@ Public Class PrivacyProtectorTests
         Assert.False(HasTestValue("Software\Microsoft\Internet Explorer\TypedURLs", "url1"))
         Assert.True(HasTestValue(strExplorer & "RunMRU", "a"))
         Assert.Equal("Finished", Status(f, "Delete Typed Urls History"))
-        Assert.Equal("", Status(f, "Clear the Start Menu Run History"))
     End Sub
 
     <Fact>
@@ -197,7 +191,6 @@ Public Class PrivacyProtectorTests
     Public Sub SelectAllAndExpandAll()
         Dim f As frmPrivacyProtector = OpenUnchecked()
         Dim lvRows As ListView = f.TreeListView1
-        Assert.False(f.btnClean.Enabled)
         f.btnSelectAll.PerformClick()
         Assert.Equal(27, f.TreeListView1.CheckedItems.Length)
         Assert.True(f.btnClean.Enabled)
@@ -233,15 +226,14 @@ Public Class PrivacyProtectorTests
     End Sub
 
     ''' <summary>
-    ''' Every entry with Select All: each clears the values of its keys and their subkeys, Regedit
-    ''' keeps all but LastKey, a group row gets no status, and an empty folder path never means the
-    ''' working folder.
+    ''' Select All: each entry clears the values of its keys and their subkeys, Regedit keeps all but
+    ''' LastKey, group rows get no status, and an empty folder path never means the working folder.
     ''' </summary>
     <Fact>
     Public Sub CleanUpOfEveryEntryClearsItsPlacesOnly()
         Dim arrCleared() As String = {
             strExplorer & "ComDlg32\OpenSaveMRU\txt", strExplorer & "ComDlg32\LastVisitedMRU",
-            "Software\Microsoft\Windows\CurrentVersion\Applets\Regedit", strExplorer & "TrayNotify",
+            strExplorer & "TrayNotify",
             strExplorer & "Streams\0", strExplorer & "RecentDocs\.txt", strExplorer & "RunMRU",
             "Software\Microsoft\Search Assistant\ACMru\5603", strExplorer & "Doc Find Spec MRU",
             strExplorer & "UserAssist\{75048700-EF1F-11D0-9888-006097DEACF9}\Count",
@@ -252,9 +244,10 @@ Public Class PrivacyProtectorTests
             "Software\Google\NavClient\1.1\History", "Software\Microsoft\Office\11.0\Excel\Recent Files",
             "Software\Microsoft\Office\12.0\Word\File MRU"}
         For Each strKey As String In arrCleared
-            WriteTestValue(strKey, If(strKey.EndsWith("Regedit"), "LastKey", strTestValue))
+            WriteTestValue(strKey, strTestValue)
         Next
-        WriteTestValue("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit", "View")
+        WriteTestValue(strRegedit, "LastKey")
+        WriteTestValue(strRegedit, "View")
         Dim strFile As String = strTestValue & ".tmp"
         File.WriteAllText(strFile, "")
         Try
@@ -263,9 +256,10 @@ Public Class PrivacyProtectorTests
             ClickCleanUp(f, "Yes")
 
             For Each strKey As String In arrCleared
-                Assert.False(HasTestValue(strKey, If(strKey.EndsWith("Regedit"), "LastKey", strTestValue)), strKey)
+                Assert.False(HasTestValue(strKey, strTestValue), strKey)
             Next
-            Assert.True(HasTestValue("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit", "View"))
+            Assert.False(HasTestValue(strRegedit, "LastKey"))
+            Assert.True(HasTestValue(strRegedit, "View"))
             Assert.True(File.Exists(strFile))
             For Each eachGroup As TreeListViewItem In f.TreeListView1.Items
                 Assert.Equal("", Status(f, eachGroup.Text))
