@@ -7,8 +7,9 @@ Imports Microsoft.Win32
 ''' </summary>
 Public Class MyClsPrivacyProtector
     Private Declare Function SHEmptyRecycleBin Lib "shell32" Alias "SHEmptyRecycleBinA" (ByVal hwnd As Integer, ByVal pszRootPath As String, ByVal dwFlags As Integer) As Integer
-    ' SHERB_NOCONFIRMATION Or SHERB_NOPROGRESSUI Or SHERB_NOSOUND: the user has already confirmed.
-    Private Const SHERB_NOALL As Integer = 7
+    ' SHERB_NOCONFIRMATION (1) Or SHERB_NOPROGRESSUI (2) Or SHERB_NOSOUND (4): the user has
+    ' already confirmed.
+    Private Const intRecycleFlags As Integer = 7
 
     Private Const strExplorer As String = "Software\Microsoft\Windows\CurrentVersion\Explorer\"
 
@@ -91,7 +92,7 @@ Public Class MyClsPrivacyProtector
 
     Public Sub CleanRecyle()
         Try
-            SHEmptyRecycleBin(0, Nothing, SHERB_NOALL)
+            SHEmptyRecycleBin(0, Nothing, intRecycleFlags)
         Catch  ' no shell32: there is no Recycle Bin to empty
         End Try
     End Sub
