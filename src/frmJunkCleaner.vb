@@ -117,6 +117,42 @@ Public Class frmJunkCleaner
         End If
     End Sub
 
+    ''' <summary>
+    ''' The scan thread's entry: a fresh list, then for each checked drive the scans that the
+    ''' options turn on (the filtered-file scan always runs). An error on one drive leaves the
+    ''' other drives to scan. Stop aborts the thread, so the Completed lines below do not run.
+    ''' </summary>
+    Private Sub StartScan()
+        Dim oneDrv As ListViewItem
+        Dim strFilter(ObjfrmJunkCleanerOptions.lstFilter.Items.Count - 1) As String
+        Dim strSkipFolder(ObjfrmJunkCleanerOptions.lstSkipFolder.Items.Count - 1) As String
+        ObjfrmJunkCleanerOptions.lstFilter.Items.CopyTo(strFilter, 0)
+        ObjfrmJunkCleanerOptions.lstSkipFolder.Items.CopyTo(strSkipFolder, 0)
+        ' On the form's thread, where the scanner adds its rows.
+        livScanFile.Invoke(New MethodInvoker(AddressOf livScanFile.Items.Clear))
+        ObjMyClsScanDirAndFile.SetListViewName = livScanFile
+        With ObjfrmJunkCleanerOptions
+            For Each oneDrv In LivDrv.CheckedItems
+                Try
+                    If .chkInvalidFolder.Checked Then ObjMyClsScanDirAndFile.StartScanUnlessDir(oneDrv.Text, strSkipFolder)
+                    If .chkEmptyFolder.Checked Then ObjMyClsScanDirAndFile.StartScanNullDir(oneDrv.Text, strSkipFolder)
+                    ObjMyClsScanDirAndFile.StartScanFile(oneDrv.Text, strFilter, strSkipFolder, .chkInvalidShortcut.Checked, .chk0Byte.Checked)
+                Catch
+                End Try
+            Next
+        End With
+        ' On the form's thread; a form closed meanwhile throws here, and nothing is left to show.
+        Try
+            Invoke(New MethodInvoker(Sub()
+                                         LivDrv.Enabled = True
+                                         btnStart.Text = "Start"
+                                         btnOptions.Enabled = True
+                                         StatusBar1.Text = "Completed. " & CalResultShow()
+                                     End Sub))
+        Catch
+        End Try
+    End Sub
+
     Private Sub btnOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOptions.Click
         ObjfrmJunkCleanerOptions.ShowDialog()
     End Sub
