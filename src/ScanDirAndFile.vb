@@ -45,6 +45,15 @@ Module ScanDirAndFile
                 ListViewName = value
             End Set
         End Property
+        ''' <summary>
+        ''' Runs on the list's own thread, and the scan thread waits for it. Under Mono the scan
+        ''' thread must neither change nor scroll the list, nor pump messages (DoEvents): either
+        ''' hangs the program once the list scrolls.
+        ''' </summary>
+        Private Sub AddRow(ByVal Item As ListViewItem)
+            ListViewName.Items.Add(Item)
+            Item.EnsureVisible()
+        End Sub
         '(1)扫描无用目录
         Public Sub StartScanUnlessDir(ByVal strScanedDirName As String, ByVal strSkipFolder() As String)
             ScanUnlessChildDir(strScanedDirName, strSkipFolder)
@@ -64,15 +73,12 @@ Module ScanDirAndFile
                             arrItem(0) = EachItem
                             arrItem(1) = "Invalid folder"
                             ObjListViewItem = New ListViewItem(arrItem)
-                            ListViewName.Items.Add(ObjListViewItem)
-                            ObjListViewItem.EnsureVisible()
-                            System.Windows.Forms.Application.DoEvents()
+                            ListViewName.Invoke(New Action(Of ListViewItem)(AddressOf AddRow), ObjListViewItem)
                         End If
                     Catch : End Try
                     ' Reset outside the Try so the flag is cleared even when adding the row
                     ' throws.
                     blnAdding = False
-                    System.Windows.Forms.Application.DoEvents()
                 Next
             Next
             For Each EachItem In Directory.GetDirectories(strCurrentDir)
@@ -80,9 +86,6 @@ Module ScanDirAndFile
                 ' listing the starting folder itself reaches the caller.
                 Try
                     ofrmJC.StatusBar1.Text = "Analyzing invalid folder: " & EachItem
-                    ' DoEvents lets the status bar repaint during long scans, which also means
-                    ' user input is handled in the middle of a scan.
-                    System.Windows.Forms.Application.DoEvents()
                     ScanUnlessChildDir(EachItem, strSkipFolder)
                 Catch : End Try
             Next
@@ -106,7 +109,6 @@ Module ScanDirAndFile
                         And Not Path.GetFileName(EachItem).ToLower = "microsoft office" Then
                             If Not MyClsGetFileInfo.IsHiddenDir(EachItem) And Not MyClsGetFileInfo.IsSysDir(EachItem) Then
                                 ofrmJC.StatusBar1.Text = "Analyzing empty folder: " & EachItem
-                                System.Windows.Forms.Application.DoEvents()
                                 ' Checked before descending. Subfolders count as entries, so a
                                 ' folder holding only empty folders is not itself listed.
                                 ScanCurrentDir(EachItem)
@@ -127,10 +129,8 @@ Module ScanDirAndFile
                     arrItem(0) = strCurrentDirName
                     arrItem(1) = "空目录"
                     ObjListViewItem = New ListViewItem(arrItem)
-                    ListViewName.Items.Add(ObjListViewItem)
-                    ObjListViewItem.EnsureVisible()
+                    ListViewName.Invoke(New Action(Of ListViewItem)(AddressOf AddRow), ObjListViewItem)
                     blnAdding = False
-                    System.Windows.Forms.Application.DoEvents()
                 End If
             End If
         End Sub
@@ -182,7 +182,6 @@ Module ScanDirAndFile
             Dim blnContinue As Boolean = True, blnMeeted As Boolean = False
             For Each EachItem In Directory.GetFiles(strCurrentDirName, "*.*")
                 ofrmJC.StatusBar1.Text = "Analyzing " & EachItem
-                System.Windows.Forms.Application.DoEvents()
                 ' The filter, shortcut and zero-byte checks run independently, so one file can be
                 ' listed several times: once per matching filter plus once per other check.
                 If AllowScan(EachItem) = True Then
@@ -225,10 +224,8 @@ Module ScanDirAndFile
                                     arrItem(0) = EachItem
                                     arrItem(1) = MyClsGetFileInfo.GetFileSize(EachItem)
                                     ObjListViewItem = New ListViewItem(arrItem)
-                                    ListViewName.Items.Add(ObjListViewItem)
-                                    ObjListViewItem.EnsureVisible()
+                                    ListViewName.Invoke(New Action(Of ListViewItem)(AddressOf AddRow), ObjListViewItem)
                                     blnAdding = False
-                                    System.Windows.Forms.Application.DoEvents()
                                 End If
                             End If
                             ' Cleared per filter so one match does not carry over to the next
@@ -255,10 +252,8 @@ Module ScanDirAndFile
                                             arrItem(0) = EachItem
                                             arrItem(1) = MyClsGetFileInfo.GetFileSize(EachItem)
                                             ObjListViewItem = New ListViewItem(arrItem)
-                                            ListViewName.Items.Add(ObjListViewItem)
-                                            ObjListViewItem.EnsureVisible()
+                                            ListViewName.Invoke(New Action(Of ListViewItem)(AddressOf AddRow), ObjListViewItem)
                                             blnAdding = False
-                                            System.Windows.Forms.Application.DoEvents()
                                         End If
                                     End If
                                 End If
@@ -274,10 +269,8 @@ Module ScanDirAndFile
                                 arrItem(0) = EachItem
                                 arrItem(1) = "0"
                                 ObjListViewItem = New ListViewItem(arrItem)
-                                ListViewName.Items.Add(ObjListViewItem)
-                                ObjListViewItem.EnsureVisible()
+                                ListViewName.Invoke(New Action(Of ListViewItem)(AddressOf AddRow), ObjListViewItem)
                                 blnAdding = False
-                                System.Windows.Forms.Application.DoEvents()
                             End If
                         Catch
                         End Try

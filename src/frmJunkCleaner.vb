@@ -265,8 +265,9 @@ Public Class frmJunkCleaner
     Private Sub frmJunkCleaner_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Try
             ' If no scan was ever started, ScanThread is Nothing, and the Catch absorbs the
-            ' resulting exception.
-            If ScanThread.ThreadState = ThreadState.Running Then
+            ' resulting exception. A scan waiting for its row to be added on this thread is alive
+            ' but not Running.
+            If ScanThread.IsAlive Then
                 ScanThread.Abort()
                 StatusBar1.Text = "Terminating thread..."
                 Application.DoEvents()
