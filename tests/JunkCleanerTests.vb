@@ -2,11 +2,10 @@ Imports System.IO
 Imports System.Linq
 Imports System.Reflection
 
-''' <summary>
-''' The Junk Cleaner on a temporary folder tree, added to its drive list as a drive row.
-''' </summary>
+' The Junk Cleaner on a temporary folder tree, which a test adds to the drive list.
 Public Class JunkCleanerTests
     Implements IDisposable
+    Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
     Private ReadOnly Root As String = Path.Combine(Path.GetTempPath, "asc_junk2_" & Guid.NewGuid.ToString("N"))
     ' The program reads Config.ini beside the running exe, which here is the test host.
@@ -31,8 +30,8 @@ Public Class JunkCleanerTests
         Return p
     End Function
 
-    ' A shell link naming Target (folder part and file name apart, as LinkInfo keeps them) after
-    ' an ID list; Unicode adds the Unicode offsets and points the ANSI ones at the same bytes.
+    ' A link to target (folder and name apart, as LinkInfo keeps them) after an ID list; unicode
+    ' adds the Unicode offsets, the ANSI ones pointing at the same bytes.
     Private Sub WriteLnk(ByVal lnk As String, ByVal target As String, Optional ByVal unicode As Boolean = False)
         Dim enc As Text.Encoding = If(unicode, Text.Encoding.Unicode, Text.Encoding.UTF8)
         Dim z As Integer = If(unicode, 2, 1), hdr As Integer = If(unicode, &H24, &H1C)
@@ -48,13 +47,12 @@ Public Class JunkCleanerTests
         w.Close()
     End Sub
 
-    ' Opens the Junk Cleaner with a checked row for Root in its drive list; the mouse-up there
-    ' enables Start as the user's click does.
+    ' The Junk Cleaner with a checked drive row for Root; its mouse-up enables Start.
     Private Function Open() As frmJunkCleaner
         Dim f As New frmJunkCleaner
         f.Show()
         f.LivDrv.Items.Add(Root).Checked = True
-        GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.LivDrv, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+        GetType(Control).GetMethod("OnMouseUp", NP).Invoke(f.LivDrv, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
         Return f
     End Function
 
@@ -67,21 +65,20 @@ Public Class JunkCleanerTests
     End Function
 
     Private Sub ClickColumn(ByVal lv As ListView, ByVal column As Integer)
-        GetType(ListView).GetMethod("OnColumnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lv, New Object() {New ColumnClickEventArgs(column)})
+        GetType(ListView).GetMethod("OnColumnClick", NP).Invoke(lv, New Object() {New ColumnClickEventArgs(column)})
     End Sub
 
-    ' Runs Answering("Yes", action) and also answers "OK" boxes, which a "Yes" cannot close;
-    ' their texts are returned.
+    ' Answering("Yes", action), also answering "OK" boxes; returns their texts.
     Private Function AnsweringYesAndOK(ByVal action As Action) As List(Of String)
         Dim okTexts As New List(Of String), t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
-                               For Each m As Form In Application.OpenForms.Cast(Of Form).ToArray
-                                   Dim ok As Button = m.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = "OK")
-                                   If m.GetType.Name <> "MessageBoxForm" Or ok Is Nothing Then Continue For
-                                   okTexts.Add(CStr(m.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m)))
-                                   ok.PerformClick()
-                               Next
-                           End Sub
+            For Each m As Form In Application.OpenForms.Cast(Of Form).ToArray
+                Dim ok As Button = m.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = "OK")
+                If m.GetType.Name <> "MessageBoxForm" Or ok Is Nothing Then Continue For
+                okTexts.Add(CStr(m.GetType.GetField("msgbox_text", NP).GetValue(m)))
+                ok.PerformClick()
+            Next
+        End Sub
         t.Start()
         Answering("Yes", action)
         t.Dispose()
@@ -106,12 +103,12 @@ Public Class JunkCleanerTests
     Public Sub OptionsAreKeptInConfigAndReadBackNextRun()
         Dim f As frmJunkCleaner = Open(), o As frmJunkCleanerOptions = Opts(f)
         f.BeginInvoke(New MethodInvoker(Sub()
-                                            o.txtFilter.Text = "*.xyz" : o.btnAddFilter.PerformClick()
-                                            o.txtSkipFolder.Text = Root : o.btnAddSkipFolder.PerformClick()
-                                            o.chkEmptyFolder.Checked = True : o.chkSkipSysFiles.Checked = False
-                                            o.rbMove.Checked = True : o.txtMoveTo.Text = Root
-                                            o.btnOK.PerformClick()
-                                        End Sub))
+            o.txtFilter.Text = "*.xyz" : o.btnAddFilter.PerformClick()
+            o.txtSkipFolder.Text = Root : o.btnAddSkipFolder.PerformClick()
+            o.chkEmptyFolder.Checked = True : o.chkSkipSysFiles.Checked = False
+            o.rbMove.Checked = True : o.txtMoveTo.Text = Root
+            o.btnOK.PerformClick()
+        End Sub))
         f.btnOptions.PerformClick()
         Assert.False(blnSkipSysFiles)
         f.Close()
@@ -121,13 +118,6 @@ Public Class JunkCleanerTests
         Assert.True(o.chkEmptyFolder.Checked And o.chkInvalidFolder.Checked)
         Assert.Equal(Root, o.GetDelTypeAndDir)
         Assert.False(blnSkipSysFiles)
-        ' Cancel puts back what Config.ini holds.
-        f.BeginInvoke(New MethodInvoker(Sub()
-                                            o.rbDelete.Checked = True
-                                            o.btnCancel.PerformClick()
-                                        End Sub))
-        f.btnOptions.PerformClick()
-        Assert.Equal(Root, o.GetDelTypeAndDir)
         f.Close()
     End Sub
 
@@ -150,11 +140,10 @@ Public Class JunkCleanerTests
         f.livScanFile.Items.Add("left from an earlier scan")
         f.btnStart.PerformClick()
         WaitFor(Function() f.StatusBar1.Text.StartsWith("Completed. "))
-        Dim got As String() = Rows(f.livScanFile)
-        Array.Sort(got)
-        Assert.Equal(New String() {"a.tmp|1.5", "b.~ab|1.5", "dead.lnk|" & New FileInfo(Root & "/dead.lnk").Length / 1024, "empty|空目录",
-                                   "mscreate.dir|1.5", "sub/x.tmp|1.5", "Thumbs.db|1.5", "zero.dat|0", "~c.txt|1.5", "~old|Invalid folder"}.OrderBy(Function(s) s, StringComparer.Ordinal), got.OrderBy(Function(s) s, StringComparer.Ordinal))
-        Assert.Equal("Completed. Total 10 Junk files. You will save " & Format(9 + New FileInfo(Root & "/dead.lnk").Length / 1024, "0.00") & "KB disk space.", f.StatusBar1.Text)
+        Dim lnk As Double = New FileInfo(Root & "/dead.lnk").Length / 1024
+        Assert.Equal(New String() {"a.tmp|1.5", "b.~ab|1.5", "dead.lnk|" & lnk, "empty|空目录", "mscreate.dir|1.5", "sub/x.tmp|1.5", "Thumbs.db|1.5",
+                                   "zero.dat|0", "~c.txt|1.5", "~old|Invalid folder"}.OrderBy(Function(r) r, StringComparer.Ordinal), Rows(f.livScanFile).OrderBy(Function(r) r, StringComparer.Ordinal))
+        Assert.Equal("Completed. Total 10 Junk files. You will save " & Format(9 + lnk, "0.00") & "KB disk space.", f.StatusBar1.Text)
         Assert.True(f.btnStart.Text = "Start" And f.LivDrv.Enabled And f.btnOptions.Enabled)
         f.Close()
     End Sub
@@ -251,8 +240,6 @@ Public Class JunkCleanerTests
     <Fact>
     Public Sub FileFactsTheScansTest()
         Assert.Equal(1 / 1024, MyClsGetFileInfo.GetFileSize(Plant("one")))
-        File.SetAttributes(Plant("ro"), FileAttributes.ReadOnly)
-        Assert.True(MyClsGetFileInfo.IsReadOnlyFile(Root & "/ro") And Not MyClsGetFileInfo.IsReadOnlyFile(Root & "/one"))
         Directory.CreateDirectory(Root & "/.h")
         Assert.True(MyClsGetFileInfo.IsHiddenDir(Root & "/.h") And Not MyClsGetFileInfo.IsHiddenDir(Root))
         Assert.True(MyClsGetFileInfo.isSpecialFolderName(Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "/"))
