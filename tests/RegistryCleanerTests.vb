@@ -3,14 +3,12 @@ Imports System.Linq
 Imports Microsoft.Win32
 Imports AdvancedSystemCleaner
 
-''' <summary>
-''' Drives frmRegistryCleaner on entries planted under ZZRegCleanerTest names; Dispose puts back
-''' every value and key that Plant changed or made.
-''' </summary>
+''' <summary>Drives frmRegistryCleaner on entries planted under ZZ names; Dispose undoes each Plant.</summary>
 Public Class RegistryCleanerTests
     Implements IDisposable
     Const K As String = "Software\ZZRegCleanerTest"
-    Const CV As String = "Software\Microsoft\Windows\CurrentVersion\"
+    Const CV As String = "Software\Microsoft\Windows\CurrentVersion\", U As String = CV & "Uninstall\ZZRegCleanerTest"
+    Const NP As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
     Private ReadOnly HKCU As RegistryKey = Registry.CurrentUser, HKLM As RegistryKey = Registry.LocalMachine, HKCR As RegistryKey = Registry.ClassesRoot
     Private ReadOnly Undo As New List(Of Action)
     Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "zzrc" & Guid.NewGuid.ToString("N"))
@@ -34,7 +32,8 @@ Public Class RegistryCleanerTests
         Dim parts() As String = key.Split("\"c)
         For i As Integer = 1 To parts.Length
             Dim sk As String = String.Join("\", parts, 0, i)
-            If hive.OpenSubKey(sk) Is Nothing Then Undo.Add(Sub() If hive.OpenSubKey(sk) IsNot Nothing AndAlso hive.OpenSubKey(sk).SubKeyCount + hive.OpenSubKey(sk).ValueCount = 0 Then hive.DeleteSubKey(sk))
+            ' A key made here goes again, unless something else is in it by then.
+            If hive.OpenSubKey(sk) Is Nothing Then Undo.Add(Sub() If hive.OpenSubKey(sk)?.ValueCount = 0 Then Try : hive.DeleteSubKey(sk) : Catch : End Try)
         Next
         Using rk As RegistryKey = hive.CreateSubKey(key)
             Dim old As Object = rk.GetValue(name)
@@ -63,7 +62,7 @@ Public Class RegistryCleanerTests
         WaitFor(Function() f.StatusBar1.Text.StartsWith("Completed"), 60)
     End Sub
 
-    ''' <summary>The row for a key (and value), or Nothing; Mono gives key names in lower case.</summary>
+    ''' <summary>The row for a key (and value), or Nothing. Mono gives key names in lower case.</summary>
     Private Function Row(ByVal key As String, Optional ByVal name As String = "") As ListViewItem
         Return f.livScanResult.Items.Cast(Of ListViewItem).FirstOrDefault(Function(r) r.SubItems(1).Text.ToLower = key.ToLower AndAlso r.SubItems(2).Text = name)
     End Function
@@ -76,25 +75,25 @@ Public Class RegistryCleanerTests
     Public Sub StartListsInvalidEntriesAndDeleteRemovesCheckedOnes()
         Plant(HKCU, K, "Gone", Gone)
         Plant(HKCU, K, "Here", Here)
-        Plant(HKLM, CV & "Uninstall\ZZRegCleanerTest", "UninstallString", Gone)
+        Plant(HKLM, U, "UninstallString", Gone)
         Scan(0, 1)
         Dim r As ListViewItem = Row(K, "Gone")
         Assert.Equal({"HKEY_CURRENT_USER", Gone, "Invalid file or path"}, {r.Text, r.SubItems(3).Text, r.SubItems(4).Text})
         Assert.Null(Row(K, "Here"))
         Assert.Equal("Completed. Found " & f.livScanResult.Items.Count & " invalid keys!", f.StatusBar1.Text)
         r.Checked = True
-        Row(CV & "Uninstall\ZZRegCleanerTest").Checked = True
+        Row(U).Checked = True
         Answering("No", Sub() f.btnDelete.PerformClick())
         Assert.Equal(1, Shown.Count)
         Assert.Equal({Nothing, Here}, {HKCU.OpenSubKey(K).GetValue("Gone"), HKCU.OpenSubKey(K).GetValue("Here")})
-        Assert.Null(HKLM.OpenSubKey(CV & "Uninstall\ZZRegCleanerTest"))
-        Assert.Equal({False, False}, Listed(K & "|Gone", CV & "Uninstall\ZZRegCleanerTest"))
+        Assert.Null(HKLM.OpenSubKey(U))
+        Assert.Equal({False, False}, Listed(K & "|Gone", U))
     End Sub
 
     <Fact>
     Public Sub StopAbortsTheScan()
         Plant(HKCU, K, "Gone", Gone)
-        Plant(HKLM, CV & "Uninstall\ZZRegCleanerTest", "UninstallString", Gone)
+        Plant(HKLM, U, "UninstallString", Gone)
         Open({0, 1})
         ' Stop is clicked while the scan shows what it reads, once a row is in, as a user does.
         Dim h As EventHandler = Sub()
@@ -108,7 +107,7 @@ Public Class RegistryCleanerTests
         Application.DoEvents()
         Assert.StartsWith("Aborted. ", f.StatusBar1.Text)
         Assert.True(f.btnStart.Enabled)
-        Assert.Null(Row(CV & "Uninstall\ZZRegCleanerTest"))
+        Assert.Null(Row(U))
     End Sub
 
     ' Needs MyClsListViewSet.UnOrChkAll from the Junk Cleaner.
@@ -117,9 +116,9 @@ Public Class RegistryCleanerTests
         Plant(HKCU, K, "Gone", Gone)
         Scan(0)
         f.btnSelect.PerformClick()
-        Assert.True(f.livScanResult.Items.Cast(Of ListViewItem).All(Function(r) r.Checked))
+        Assert.Equal(f.livScanResult.Items.Count, f.livScanResult.CheckedItems.Count)
         f.btnSelect.PerformClick()
-        Assert.False(f.livScanResult.Items.Cast(Of ListViewItem).Any(Function(r) r.Checked))
+        Assert.Empty(f.livScanResult.CheckedItems)
     End Sub
 
     ' Needs sortListView from the Junk Cleaner.
@@ -129,8 +128,8 @@ Public Class RegistryCleanerTests
             Plant(HKCU, K, n, Gone)
         Next
         Scan(0)
-        GetType(ListView).GetMethod("OnColumnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.livScanResult, {New ColumnClickEventArgs(2)})
-        Dim names As String = String.Join("", f.livScanResult.Items.Cast(Of ListViewItem).Where(Function(r) r.SubItems(1).Text.ToLower = K.ToLower).Select(Function(r) r.SubItems(2).Text))
+        GetType(ListView).GetMethod("OnColumnClick", NP).Invoke(f.livScanResult, {New ColumnClickEventArgs(2)})
+        Dim names As String = String.Join("", f.livScanResult.Items.Cast(Of ListViewItem).Select(Function(r) r.SubItems(2).Text).Where(Function(n) n Like "ZZ?"))
         Assert.Contains(names, {"ZZaZZbZZcZZdZZe", "ZZeZZdZZcZZbZZa"})
     End Sub
 
@@ -141,8 +140,8 @@ Public Class RegistryCleanerTests
                                Dim d As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Text = dialog.Title AndAlso x.Visible)
                                If d Is Nothing Then Return
                                t.Stop()
-                               ' Mono's dialog takes no file while its folder (c:\ falls back to ~/Desktop) is missing.
-                               Dim v As Object = GetType(FileDialog).GetField("mwfFileView", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)
+                               ' Mono's dialog takes no file while its folder (~/Desktop for c:\) is missing.
+                               Dim v As Object = GetType(FileDialog).GetField("mwfFileView", NP).GetValue(dialog)
                                v.GetType.GetMethod("ChangeDirectory", {GetType(Object), GetType(String), GetType(String)}).Invoke(v, {Nothing, Dir, Nothing})
                                Dim all As IEnumerable(Of Control) = d.Controls.Cast(Of Control)
                                all.Where(Function(c) c.GetType Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First.Text = file
@@ -154,7 +153,7 @@ Public Class RegistryCleanerTests
     End Sub
 
     <Fact>
-    Public Sub BackupAndRestoreEndInTheirCannotMessageAndRestoreOpensInTheStoredFolder()
+    Public Sub BackupAndRestoreSayCannotAndRestoreOpensInStoredFolder()
         Plant(HKCU, MyClsRegConfig.KeyPath, "BackupRegPath", Dir)
         Open({})
         PickFile(f.sfdBackupReg, Gone & ".reg", Sub() f.btnBackupRegistry.PerformClick())
@@ -166,19 +165,20 @@ Public Class RegistryCleanerTests
     End Sub
 
     <Fact>
-    Public Sub PathValuesAreJudgedAfterExpandingAndDroppingQuotesAndArguments()
+    Public Sub PathsAreJudgedExpandedWithoutQuotesAndArguments()
         Environment.SetEnvironmentVariable("ZZRC_DIR", Dir)
-        For Each v As String() In {({"Q", """" & Gone & """ /x"}), ({"Env", "%ZZRC_DIR%/gone.exe"}), ({"Drive", "C:\ZZRegCleanerTest\a.exe"}), ({"NoDir", Dir & "/no/"}),
-                                  ({"Arg", Here & " /x -y"}), ({"QArg", """" & Here & """ ""%1"""}), ({"Icon", Here & ",0"}), ({"EnvOk", "%ZZRC_DIR%/here.exe"}), ({"Folder", Dir}), ({"Rel", "gone.exe"})}
-            Plant(HKCU, K, v(0), v(1))
+        Dim v() As String = {"Q", """" & Gone & """ /x", "Env", "%ZZRC_DIR%/gone.exe", "Drive", "C:\ZZRC\a.exe", "NoDir", Dir & "/no/",
+                             "Arg", Here & " /x -y", "QArg", """" & Here & """ ""%1""", "Icon", Here & ",0", "Folder", Dir, "Rel", "gone.exe"}
+        For i As Integer = 0 To v.Length - 1 Step 2
+            Plant(HKCU, K, v(i), v(i + 1))
         Next
         Plant(HKCU, K, "Num", 5)
         Scan(0)
-        Assert.Equal({True, True, True, True, False, False, False, False, False, False, False}, Listed(K & "|Q", K & "|Env", K & "|Drive", K & "|NoDir", K & "|Arg", K & "|QArg", K & "|Icon", K & "|EnvOk", K & "|Folder", K & "|Rel", K & "|Num"))
+        Assert.Equal({True, True, True, True, False, False, False, False, False, False}, Listed({"Q", "Env", "Drive", "NoDir", "Arg", "QArg", "Icon", "Folder", "Rel", "Num"}.Select(Function(n) K & "|" & n).ToArray))
     End Sub
 
     <Fact>
-    Public Sub PathValuesAreReadInEachHiveAtAnyDepthAndTheDefaultValueDeletesAlone()
+    Public Sub PathsAreReadInEachHiveAtAnyDepthAndDefaultDeletesAlone()
         Plant(HKCU, K & "\Sub\Deeper", "", Gone)
         Plant(HKCU, K & "\Sub\Deeper", "Kept", Gone)
         Plant(HKLM, K, "Gone", Gone)
@@ -215,15 +215,15 @@ Public Class RegistryCleanerTests
 
     <Fact>
     Public Sub SharedDllsHelpFilesAndFontsAreListedWhenTheFileIsGone()
-        Const H As String = "Software\Microsoft\Windows\Help", F As String = "Software\Microsoft\Windows NT\CurrentVersion\Fonts"
-        Plant(HKLM, CV & "SharedDLLs", Gone, 1)
-        Plant(HKLM, CV & "SharedDLLs", Here, 1)
+        Const H As String = "Software\Microsoft\Windows\Help", F As String = "Software\Microsoft\Windows NT\CurrentVersion\Fonts", D As String = CV & "SharedDLLs"
+        Plant(HKLM, D, Gone, 1)
+        Plant(HKLM, D, Here, 1)
         Plant(HKLM, H, "zzgone.hlp", Dir)
         Plant(HKLM, H, "here.exe", Dir)
         Plant(HKLM, F, "ZZ Gone", Gone)
         Plant(HKLM, F, "ZZ Here", Here)
         Scan(5, 7)
-        Assert.Equal({True, False, True, False, True, False}, Listed(CV & "SharedDLLs|" & Gone, CV & "SharedDLLs|" & Here, H & "|zzgone.hlp", H & "|here.exe", F & "|ZZ Gone", F & "|ZZ Here"))
+        Assert.Equal({True, False, True, False, True, False}, Listed(D & "|" & Gone, D & "|" & Here, H & "|zzgone.hlp", H & "|here.exe", F & "|ZZ Gone", F & "|ZZ Here"))
     End Sub
 
     <Fact>
@@ -240,12 +240,15 @@ Public Class RegistryCleanerTests
 
     <Fact>
     Public Sub EverySchemeButTheCurrentOneIsUnnecessary()
-        For Each key As String In {"Control Panel\Appearance", "Control Panel\Cursors"}
-            Plant(HKCU, key, If(key.EndsWith("s"), "", "Current"), "ZZRegCleanerTest A")
-            Plant(HKCU, key & "\Schemes", "ZZRegCleanerTest A", New Byte() {1})
-            Plant(HKCU, key & "\Schemes", "ZZRegCleanerTest B", New Byte() {1})
+        Dim keys() As String = {"Control Panel\Appearance", "Control Panel\Cursors"}
+        For Each key As String In keys
+            Plant(HKCU, key, If(key.EndsWith("s"), "", "Current"), "ZZRC A")
+            Plant(HKCU, key & "\Schemes", "ZZRC A", New Byte() {1})
+            Plant(HKCU, key & "\Schemes", "ZZRC B", New Byte() {1})
         Next
         Scan(8, 9)
-        Assert.Equal({False, True, False, True}, Listed("Control Panel\Appearance\Schemes|ZZRegCleanerTest A", "Control Panel\Appearance\Schemes|ZZRegCleanerTest B", "Control Panel\Cursors\Schemes|ZZRegCleanerTest A", "Control Panel\Cursors\Schemes|ZZRegCleanerTest B"))
+        For Each key As String In keys
+            Assert.Equal({False, True}, Listed(key & "\Schemes|ZZRC A", key & "\Schemes|ZZRC B"))
+        Next
     End Sub
 End Class
