@@ -15,31 +15,31 @@ Partial Class frmASC
         '
         'btnJunkCleaner
         '
-        Me.btnJunkCleaner.Location = New System.Drawing.Point(20, 20)
+        Me.btnJunkCleaner.Location = New System.Drawing.Point(70, 20)
         Me.btnJunkCleaner.Size = New System.Drawing.Size(160, 30)
         Me.btnJunkCleaner.Text = "Junk Cleaner"
         '
         'btnRegistryCleaner
         '
-        Me.btnRegistryCleaner.Location = New System.Drawing.Point(20, 60)
+        Me.btnRegistryCleaner.Location = New System.Drawing.Point(70, 60)
         Me.btnRegistryCleaner.Size = New System.Drawing.Size(160, 30)
         Me.btnRegistryCleaner.Text = "Registry Cleaner"
         '
         'btnPrivacyProtector
         '
-        Me.btnPrivacyProtector.Location = New System.Drawing.Point(20, 100)
+        Me.btnPrivacyProtector.Location = New System.Drawing.Point(70, 100)
         Me.btnPrivacyProtector.Size = New System.Drawing.Size(160, 30)
         Me.btnPrivacyProtector.Text = "Privacy Protector"
         '
         'btnHelpAndContact
         '
-        Me.btnHelpAndContact.Location = New System.Drawing.Point(20, 140)
+        Me.btnHelpAndContact.Location = New System.Drawing.Point(70, 140)
         Me.btnHelpAndContact.Size = New System.Drawing.Size(160, 30)
         Me.btnHelpAndContact.Text = "Help and Contact"
         '
         'frmASC
         '
-        Me.ClientSize = New System.Drawing.Size(200, 190)
+        Me.ClientSize = New System.Drawing.Size(300, 190)
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnJunkCleaner, Me.btnRegistryCleaner, Me.btnPrivacyProtector, Me.btnHelpAndContact})
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.MaximizeBox = False
