@@ -39,10 +39,8 @@ Partial Class frmJunkCleanerOptions
     Friend WithEvents rbRecycle As System.Windows.Forms.RadioButton
     Friend WithEvents rbMove As System.Windows.Forms.RadioButton
     Friend WithEvents txtMoveTo As System.Windows.Forms.TextBox
-    Friend WithEvents btnBrowse As System.Windows.Forms.Button
     Friend WithEvents btnOK As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
-    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.grpFilter = New System.Windows.Forms.GroupBox
         Me.lstFilter = New System.Windows.Forms.ListBox
@@ -66,10 +64,8 @@ Partial Class frmJunkCleanerOptions
         Me.rbRecycle = New System.Windows.Forms.RadioButton
         Me.rbMove = New System.Windows.Forms.RadioButton
         Me.txtMoveTo = New System.Windows.Forms.TextBox
-        Me.btnBrowse = New System.Windows.Forms.Button
         Me.btnOK = New System.Windows.Forms.Button
         Me.btnCancel = New System.Windows.Forms.Button
-        Me.FolderBrowserDialog1 = New System.Windows.Forms.FolderBrowserDialog
         Me.grpFilter.SuspendLayout()
         Me.grpSkipFolder.SuspendLayout()
         Me.grpScan.SuspendLayout()
@@ -220,7 +216,7 @@ Partial Class frmJunkCleanerOptions
         '
         'grpDelete
         '
-        Me.grpDelete.Controls.AddRange(New System.Windows.Forms.Control() {Me.rbDelete, Me.rbRecycle, Me.rbMove, Me.txtMoveTo, Me.btnBrowse})
+        Me.grpDelete.Controls.AddRange(New System.Windows.Forms.Control() {Me.rbDelete, Me.rbRecycle, Me.rbMove, Me.txtMoveTo})
         Me.grpDelete.Location = New System.Drawing.Point(232, 214)
         Me.grpDelete.Name = "grpDelete"
         Me.grpDelete.Size = New System.Drawing.Size(216, 164)
@@ -255,18 +251,9 @@ Partial Class frmJunkCleanerOptions
         '
         Me.txtMoveTo.Location = New System.Drawing.Point(10, 94)
         Me.txtMoveTo.Name = "txtMoveTo"
-        Me.txtMoveTo.Size = New System.Drawing.Size(160, 20)
+        Me.txtMoveTo.Size = New System.Drawing.Size(198, 20)
         Me.txtMoveTo.TabIndex = 3
         Me.txtMoveTo.Text = ""
-        '
-        'btnBrowse
-        '
-        Me.btnBrowse.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.btnBrowse.Location = New System.Drawing.Point(176, 93)
-        Me.btnBrowse.Name = "btnBrowse"
-        Me.btnBrowse.Size = New System.Drawing.Size(32, 23)
-        Me.btnBrowse.TabIndex = 4
-        Me.btnBrowse.Text = "..."
         '
         'btnOK
         '

@@ -98,11 +98,4 @@ Public Class frmJunkCleanerOptions
     Private Sub btnDelSkipFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelSkipFolder.Click
         If lstSkipFolder.SelectedIndex >= 0 Then lstSkipFolder.Items.RemoveAt(lstSkipFolder.SelectedIndex)
     End Sub
-
-    Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
-        If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
-            txtMoveTo.Text = FolderBrowserDialog1.SelectedPath
-            rbMove.Checked = True
-        End If
-    End Sub
 End Class
