@@ -109,6 +109,12 @@ Public Class frmJunkCleaner
                 Loop
                 ScanThread.Abort()
             End If
+            ' Abort only asks the scan to end. The status below waits until it has, and until
+            ' the rows and lines it left queued have landed.
+            Do While ScanThread.IsAlive
+                Application.DoEvents()
+            Loop
+            Application.DoEvents()
 
             LivDrv.Enabled = True
             btnStart.Text = "Start"
@@ -120,7 +126,8 @@ Public Class frmJunkCleaner
     ''' <summary>
     ''' The scan thread's entry: a fresh list, then for each checked drive the scans that the
     ''' options turn on (the filtered-file scan always runs). An error on one drive leaves the
-    ''' other drives to scan. Stop aborts the thread, so the Completed lines below do not run.
+    ''' other drives to scan. Stop aborts the thread; if the scan reaches the Completed lines below
+    ''' first, Stop's own line still comes after them.
     ''' </summary>
     Private Sub StartScan()
         Dim oneDrv As ListViewItem

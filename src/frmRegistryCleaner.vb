@@ -136,6 +136,12 @@ Public Class frmRegistryCleaner
 
             Me.ScanThread.Abort()
         End If
+        ' Abort only asks the scan to end. The status below waits until it has, and until the
+        ' rows and lines it left queued have landed.
+        Do While Me.ScanThread.IsAlive
+            Application.DoEvents()
+        Loop
+        Application.DoEvents()
 
         Me.clbSelectedItem.Enabled = True
         Me.btnStart.Enabled = True

@@ -150,15 +150,28 @@ Public Class JunkCleanerTests
 
     <Fact>
     Public Sub StopAbortsTheScan()
-        For i As Integer = 1 To 3000
-            Plant("d" & i & If(i Mod 100 = 0, "/x.tmp", "/keep.txt"))
+        ' One junk file in a thousand, the others without an extension, which the "*.~*" filter
+        ' throws on: a long scan that goes on writing its status lines between rows.
+        For i As Integer = 1 To 15000
+            Plant("d" & i \ 100 & "/f" & i & If(i Mod 1000 = 500, ".tmp", ""))
         Next
         Dim f As frmJunkCleaner = Open()
-        f.btnStart.PerformClick()
-        f.btnStart.PerformClick()
-        WaitFor(Function() Not Field(Of Threading.Thread)(f, "ScanThread").IsAlive)
-        Assert.StartsWith("Aborted. Total ", f.StatusBar1.Text)
-        Assert.True(f.livScanFile.Items.Count < 30 And f.btnStart.Text = "Start" And f.LivDrv.Enabled And f.btnOptions.Enabled)
+        ' Stopped five times, each a while after its first row; whether Mono ends the thread at once
+        ' varies, so one stop alone may not show it. Nothing of a stopped scan comes after.
+        For Each round As Integer In {1, 2, 3, 4, 5}
+            f.btnStart.PerformClick()
+            ' Stop is queued behind the rows of the scan, as a user's click is.
+            Threading.Tasks.Task.Run(Sub()
+                                         Do Until f.StatusBar1.Text.StartsWith("Analyzing ") And f.livScanFile.Items.Count > 0 : Threading.Thread.Sleep(1) : Loop
+                                         Threading.Thread.Sleep(150)
+                                         f.BeginInvoke(New MethodInvoker(AddressOf f.btnStart.PerformClick))
+                                     End Sub)
+            WaitFor(Function() Not Field(Of Threading.Thread)(f, "ScanThread").IsAlive)
+            Threading.Thread.Sleep(200)
+            Application.DoEvents()
+            Assert.StartsWith("Aborted. Total " & f.livScanFile.Items.Count & " Junk files.", f.StatusBar1.Text)
+            Assert.True(f.btnStart.Text = "Start" And f.LivDrv.Enabled And f.btnOptions.Enabled)
+        Next
         f.Close()
     End Sub
 

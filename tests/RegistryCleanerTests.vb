@@ -93,21 +93,24 @@ Public Class RegistryCleanerTests
     <Fact>
     Public Sub StopAbortsTheScan()
         Plant(HKCU, K, "Gone", Gone)
+        For i As Integer = 1 To 300
+            Plant(HKCU, K & "\k" & i, "Here", Here)
+        Next
         Plant(HKLM, U, "UninstallString", Gone)
         Open({0, 1})
-        ' Stop is clicked while the scan shows what it reads, once a row is in, as a user does.
-        Dim h As EventHandler = Sub()
-                                    If f.livScanResult.Items.Count = 0 Then Return
-                                    RemoveHandler f.StatusBar1.TextChanged, h
-                                    f.btnStop.PerformClick()
-                                End Sub
-        AddHandler f.StatusBar1.TextChanged, h
-        f.btnStart.PerformClick()
-        WaitFor(Function() Not Field(Of Threading.Thread)(f, "ScanThread").IsAlive)
-        Application.DoEvents()
-        Assert.StartsWith("Aborted. ", f.StatusBar1.Text)
-        Assert.True(f.btnStart.Enabled)
-        Assert.Null(Row(U))
+        ' Stopped twice while the scan waits to show its next line, as when the user's click is
+        ' handled first: nothing of a stopped scan comes after.
+        For Each round As Integer In {1, 2}
+            f.btnStart.PerformClick()
+            WaitFor(Function() Row(K, "Gone") IsNot Nothing)
+            Threading.Thread.Sleep(100)
+            f.btnStop.PerformClick()
+            WaitFor(Function() Not Field(Of Threading.Thread)(f, "ScanThread").IsAlive)
+            Threading.Thread.Sleep(100)
+            Application.DoEvents()
+            Assert.Equal("Aborted. Found " & f.livScanResult.Items.Count & " invalid keys!", f.StatusBar1.Text)
+            Assert.True(f.btnStart.Enabled And Row(U) Is Nothing)
+        Next
     End Sub
 
     ' Needs MyClsListViewSet.UnOrChkAll from the Junk Cleaner.
