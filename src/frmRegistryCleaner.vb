@@ -138,9 +138,9 @@ Public Class frmRegistryCleaner
         End If
         ' Abort only asks the scan to end. The status below waits until it has, and until the
         ' rows and lines it left queued have landed.
-        Do While Me.ScanThread.IsAlive
+        While Me.ScanThread.IsAlive
             Application.DoEvents()
-        Loop
+        End While
         Application.DoEvents()
 
         Me.clbSelectedItem.Enabled = True
