@@ -260,7 +260,6 @@ Module RegistryCleaner
         End Sub
 
         Private Sub AddItem(ByVal Hive As RegistryKey, ByVal strKey As String, ByVal strValueName As String, ByVal strValue As String, ByVal strExplain As String)
-            blnAdding = True
             Try
                 arrItem(0) = Hive.Name
                 arrItem(1) = strKey
@@ -272,13 +271,17 @@ Module RegistryCleaner
                 ' from the scan thread hangs Mono's X11 driver.
                 ListViewName.Invoke(New MethodInvoker(AddressOf ShowItem))
             Catch : End Try
-            ' Reset outside the Try so the flag is cleared even when adding the row throws.
-            blnAdding = False
         End Sub
 
+        ''' <summary>
+        ''' blnAdding marks the add itself, not the scan thread's wait for it, so Stop does not
+        ''' wait on a scan whose rows come one after another.
+        ''' </summary>
         Private Sub ShowItem()
+            blnAdding = True
             ListViewName.Items.Add(ObjListViewItem)
             ObjListViewItem.EnsureVisible()
+            blnAdding = False
         End Sub
 
         Private Sub ShowStatus(ByVal strText As String)

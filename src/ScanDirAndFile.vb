@@ -48,11 +48,14 @@ Module ScanDirAndFile
         ''' <summary>
         ''' Runs on the list's own thread, and the scan thread waits for it. Under Mono the scan
         ''' thread must neither change nor scroll the list, nor pump messages (DoEvents): either
-        ''' hangs the program once the list scrolls.
+        ''' hangs the program once the list scrolls. blnAdding marks the add itself, not the scan
+        ''' thread's wait for it, so Stop does not wait on a scan whose rows come one after another.
         ''' </summary>
         Private Sub AddRow(ByVal Item As ListViewItem)
+            blnAdding = True
             ListViewName.Items.Add(Item)
             Item.EnsureVisible()
+            blnAdding = False
         End Sub
         '(1)扫描无用目录
         Public Sub StartScanUnlessDir(ByVal strScanedDirName As String, ByVal strSkipFolder() As String)
@@ -69,16 +72,12 @@ Module ScanDirAndFile
                 For Each EachItem In Directory.GetDirectories(strCurrentDir, DirName)
                     Try
                         If Not isSkipFolder(EachItem, strSkipFolder) Then
-                            blnAdding = True
                             arrItem(0) = EachItem
                             arrItem(1) = "Invalid folder"
                             ObjListViewItem = New ListViewItem(arrItem)
                             ListViewName.Invoke(New Action(Of ListViewItem)(AddressOf AddRow), ObjListViewItem)
                         End If
                     Catch : End Try
-                    ' Reset outside the Try so the flag is cleared even when adding the row
-                    ' throws.
-                    blnAdding = False
                 Next
             Next
             For Each EachItem In Directory.GetDirectories(strCurrentDir)
@@ -125,12 +124,10 @@ Module ScanDirAndFile
             ' Counts files and subfolders alike.
             If Directory.GetFileSystemEntries(strCurrentDirName).Length = 0 Then
                 If Not MyClsGetFileInfo.isSpecialFolderName(strCurrentDirName) Then
-                    blnAdding = True
                     arrItem(0) = strCurrentDirName
                     arrItem(1) = "空目录"
                     ObjListViewItem = New ListViewItem(arrItem)
                     ListViewName.Invoke(New Action(Of ListViewItem)(AddressOf AddRow), ObjListViewItem)
-                    blnAdding = False
                 End If
             End If
         End Sub
@@ -220,12 +217,10 @@ Module ScanDirAndFile
                                 ' These two names are never listed, whichever filter matches them.
                                 If Not Path.GetFileName(EachItem).ToLower = "data.bak" And _
                                 Not Path.GetFileName(EachItem).ToLower = "wpa.bak" Then
-                                    blnAdding = True
                                     arrItem(0) = EachItem
                                     arrItem(1) = MyClsGetFileInfo.GetFileSize(EachItem)
                                     ObjListViewItem = New ListViewItem(arrItem)
                                     ListViewName.Invoke(New Action(Of ListViewItem)(AddressOf AddRow), ObjListViewItem)
-                                    blnAdding = False
                                 End If
                             End If
                             ' Cleared per filter so one match does not carry over to the next
@@ -248,12 +243,10 @@ Module ScanDirAndFile
                                         ' Retries on the shortcut's own drive. For E:\l\a.lnk
                                         ' pointing at C:\app\x.exe, this tests E:\app\x.exe.
                                         If Not File.Exists(EachItem(0) & objShellShortcut.Path.Remove(0, 1)) Then
-                                            blnAdding = True
                                             arrItem(0) = EachItem
                                             arrItem(1) = MyClsGetFileInfo.GetFileSize(EachItem)
                                             ObjListViewItem = New ListViewItem(arrItem)
                                             ListViewName.Invoke(New Action(Of ListViewItem)(AddressOf AddRow), ObjListViewItem)
-                                            blnAdding = False
                                         End If
                                     End If
                                 End If
@@ -265,12 +258,10 @@ Module ScanDirAndFile
                     If Scan0Byte = True Then
                         Try
                             If MyClsGetFileInfo.GetFileSize(EachItem) = 0 Then
-                                blnAdding = True
                                 arrItem(0) = EachItem
                                 arrItem(1) = "0"
                                 ObjListViewItem = New ListViewItem(arrItem)
                                 ListViewName.Invoke(New Action(Of ListViewItem)(AddressOf AddRow), ObjListViewItem)
-                                blnAdding = False
                             End If
                         Catch
                         End Try

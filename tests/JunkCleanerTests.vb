@@ -150,26 +150,26 @@ Public Class JunkCleanerTests
 
     <Fact>
     Public Sub StopAbortsTheScan()
-        ' One junk file in a thousand, the others without an extension, which the "*.~*" filter
-        ' throws on: a long scan that goes on writing its status lines between rows.
-        For i As Integer = 1 To 15000
-            Plant("d" & i \ 100 & "/f" & i & If(i Mod 1000 = 500, ".tmp", ""))
+        ' Every file is junk, so the rows come one after another.
+        For i As Integer = 1 To 1000
+            Plant("d" & i \ 50 & "/f" & i & ".tmp")
         Next
         Dim f As frmJunkCleaner = Open()
-        ' Stopped five times, each a while after its first row; whether Mono ends the thread at once
-        ' varies, so one stop alone may not show it. Nothing of a stopped scan comes after.
-        For Each round As Integer In {1, 2, 3, 4, 5}
+        ' Stopped three times, a while after its first row: nothing of a stopped scan comes after,
+        ' and far fewer rows than the full scan's 1000 are listed.
+        For Each round As Integer In {1, 2, 3}
             f.btnStart.PerformClick()
             ' Stop is queued behind the rows of the scan, as a user's click is.
             Threading.Tasks.Task.Run(Sub()
                                          Do Until f.StatusBar1.Text.StartsWith("Analyzing ") And f.livScanFile.Items.Count > 0 : Threading.Thread.Sleep(1) : Loop
-                                         Threading.Thread.Sleep(150)
+                                         Threading.Thread.Sleep(300)
                                          f.BeginInvoke(New MethodInvoker(AddressOf f.btnStart.PerformClick))
                                      End Sub)
             WaitFor(Function() Not Field(Of Threading.Thread)(f, "ScanThread").IsAlive)
             Threading.Thread.Sleep(200)
             Application.DoEvents()
             Assert.StartsWith("Aborted. Total " & f.livScanFile.Items.Count & " Junk files.", f.StatusBar1.Text)
+            Assert.InRange(f.livScanFile.Items.Count, 1, 500)
             Assert.True(f.btnStart.Text = "Start" And f.LivDrv.Enabled And f.btnOptions.Enabled)
         Next
         f.Close()

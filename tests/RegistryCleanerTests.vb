@@ -92,23 +92,29 @@ Public Class RegistryCleanerTests
 
     <Fact>
     Public Sub StopAbortsTheScan()
-        Plant(HKCU, K, "Gone", Gone)
-        For i As Integer = 1 To 300
-            Plant(HKCU, K & "\k" & i, "Here", Here)
+        ' Every value is invalid, so the rows come one after another.
+        For i As Integer = 1 To 100
+            For j As Integer = 1 To 10
+                Plant(HKCU, K & "\k" & i, "v" & j, Gone)
+            Next
         Next
         Plant(HKLM, U, "UninstallString", Gone)
         Open({0, 1})
-        ' Stopped twice while the scan waits to show its next line, as when the user's click is
-        ' handled first: nothing of a stopped scan comes after.
+        ' Stopped twice, a while after its first row: nothing of a stopped scan comes after, and far
+        ' fewer rows than the full scan's 1000 are listed.
         For Each round As Integer In {1, 2}
             f.btnStart.PerformClick()
-            WaitFor(Function() Row(K, "Gone") IsNot Nothing)
-            Threading.Thread.Sleep(100)
-            f.btnStop.PerformClick()
+            ' Stop is queued behind the rows of the scan, as a user's click is.
+            Threading.Tasks.Task.Run(Sub()
+                                         Do Until f.livScanResult.Items.Count > 0 : Threading.Thread.Sleep(1) : Loop
+                                         Threading.Thread.Sleep(300)
+                                         f.BeginInvoke(New MethodInvoker(AddressOf f.btnStop.PerformClick))
+                                     End Sub)
             WaitFor(Function() Not Field(Of Threading.Thread)(f, "ScanThread").IsAlive)
             Threading.Thread.Sleep(100)
             Application.DoEvents()
             Assert.Equal("Aborted. Found " & f.livScanResult.Items.Count & " invalid keys!", f.StatusBar1.Text)
+            Assert.InRange(f.livScanResult.Items.Count, 1, 500)
             Assert.True(f.btnStart.Enabled And Row(U) Is Nothing)
         Next
     End Sub
