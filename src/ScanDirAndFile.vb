@@ -57,6 +57,14 @@ Module ScanDirAndFile
             Item.EnsureVisible()
             blnAdding = False
         End Sub
+
+        ''' <summary>
+        ''' On the form's thread: under Mono a status write from the scan thread throws now and
+        ''' then, and the Catch that takes it drops the rest of that folder and all below it.
+        ''' </summary>
+        Private Sub ShowStatus(ByVal strText As String)
+            ofrmJC.Invoke(New MethodInvoker(Sub() ofrmJC.StatusBar1.Text = strText))
+        End Sub
         '(1)扫描无用目录
         Public Sub StartScanUnlessDir(ByVal strScanedDirName As String, ByVal strSkipFolder() As String)
             ScanUnlessChildDir(strScanedDirName, strSkipFolder)
@@ -84,7 +92,7 @@ Module ScanDirAndFile
                 ' An error in one subtree is swallowed so its siblings are still scanned. An error
                 ' listing the starting folder itself reaches the caller.
                 Try
-                    ofrmJC.StatusBar1.Text = "Analyzing invalid folder: " & EachItem
+                    ShowStatus("Analyzing invalid folder: " & EachItem)
                     ScanUnlessChildDir(EachItem, strSkipFolder)
                 Catch : End Try
             Next
@@ -107,7 +115,7 @@ Module ScanDirAndFile
                         And Not Path.GetFileName(EachItem).ToLower = "common files" _
                         And Not Path.GetFileName(EachItem).ToLower = "microsoft office" Then
                             If Not MyClsGetFileInfo.IsHiddenDir(EachItem) And Not MyClsGetFileInfo.IsSysDir(EachItem) Then
-                                ofrmJC.StatusBar1.Text = "Analyzing empty folder: " & EachItem
+                                ShowStatus("Analyzing empty folder: " & EachItem)
                                 ' Checked before descending. Subfolders count as entries, so a
                                 ' folder holding only empty folders is not itself listed.
                                 ScanCurrentDir(EachItem)
@@ -178,7 +186,7 @@ Module ScanDirAndFile
         ByVal strSkipFolder() As String, ByVal ScanInvalidShortcut As Boolean, ByVal Scan0Byte As Boolean)
             Dim blnContinue As Boolean = True, blnMeeted As Boolean = False
             For Each EachItem In Directory.GetFiles(strCurrentDirName, "*.*")
-                ofrmJC.StatusBar1.Text = "Analyzing " & EachItem
+                ShowStatus("Analyzing " & EachItem)
                 ' The filter, shortcut and zero-byte checks run independently, so one file can be
                 ' listed several times: once per matching filter plus once per other check.
                 If AllowScan(EachItem) = True Then
@@ -289,7 +297,7 @@ Module ScanDirAndFile
         End Sub
         '(10)扫描定制特定格式的文件
         Public Sub StartScanFile(ByVal strScanedDirName As String, ByVal strFileFilter() As String)
-            ofrmJC.StatusBar1.Text = "Analyzing " & strScanedDirName
+            ShowStatus("Analyzing " & strScanedDirName)
             System.Windows.Forms.Application.DoEvents()
             ScanCurrentDirFile(strScanedDirName, strFileFilter)
             ScanChildDir(strScanedDirName, strFileFilter)
@@ -304,7 +312,7 @@ Module ScanDirAndFile
             Dim blnContinue As Boolean = True
             For Each EachItem In Directory.GetFiles(strCurrentDirName)
                 blnDoubleScan = False
-                ofrmJC.StatusBar1.Text = "Analyzing " & EachItem
+                ShowStatus("Analyzing " & EachItem)
                 System.Windows.Forms.Application.DoEvents()
                 Try
                     If Not strFileFilter Is Nothing Then

@@ -127,6 +127,13 @@ Public Class JunkCleanerTests
             Plant(n, 1536)
         Next
         Plant("zero.dat", 0)
+        ' Thousands of status lines: none may cost a folder its rows.
+        For d As Integer = 1 To 400
+            For j As Integer = 1 To 80
+                Plant("bulk/d" & d & "/f" & j & ".txt")
+            Next
+            Plant("bulk/d" & d & "/z.dat", 0)
+        Next
         File.SetAttributes(Plant("ro.tmp"), FileAttributes.ReadOnly)
         Directory.CreateDirectory(Root & "/empty")
         Directory.CreateDirectory(Root & "/skip/e")
@@ -139,11 +146,12 @@ Public Class JunkCleanerTests
         o.chkEmptyFolder.Checked = True
         f.livScanFile.Items.Add("left from an earlier scan")
         f.btnStart.PerformClick()
-        WaitFor(Function() f.StatusBar1.Text.StartsWith("Completed. "))
+        WaitFor(Function() f.StatusBar1.Text.StartsWith("Completed. "), 60)
         Dim lnk As Double = New FileInfo(Root & "/dead.lnk").Length / 1024
         Assert.Equal(New String() {"a.tmp|1.5", "b.~ab|1.5", "dead.lnk|" & lnk, "empty|空目录", "mscreate.dir|1.5", "sub/x.tmp|1.5", "Thumbs.db|1.5",
-                                   "zero.dat|0", "~c.txt|1.5", "~old|Invalid folder"}.OrderBy(Function(r) r, StringComparer.Ordinal), Rows(f.livScanFile).OrderBy(Function(r) r, StringComparer.Ordinal))
-        Assert.Equal("Completed. Total 10 Junk files. You will save " & Format(9 + lnk, "0.00") & "KB disk space.", f.StatusBar1.Text)
+                                   "zero.dat|0", "~c.txt|1.5", "~old|Invalid folder"}.Concat(Enumerable.Range(1, 400).Select(Function(d) "bulk/d" & d & "/z.dat|0")).OrderBy(Function(r) r, StringComparer.Ordinal),
+                     Rows(f.livScanFile).OrderBy(Function(r) r, StringComparer.Ordinal))
+        Assert.Equal("Completed. Total 410 Junk files. You will save " & Format(9 + lnk, "0.00") & "KB disk space.", f.StatusBar1.Text)
         Assert.True(f.btnStart.Text = "Start" And f.LivDrv.Enabled And f.btnOptions.Enabled)
         f.Close()
     End Sub

@@ -42,13 +42,16 @@ Module UI
         Next
     End Sub
 
-    ''' <summary>Pumps messages until the condition holds, or fails after the given seconds.</summary>
+    ''' <summary>
+    ''' Pumps messages without a pause, as the program's message loop does, until the condition
+    ''' holds, or fails after the given seconds.
+    ''' </summary>
     Public Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 20)
         Dim limit As Date = Now.AddSeconds(seconds)
         Do Until condition()
             If Now > limit Then Throw New TimeoutException("condition not met")
             Application.DoEvents()
-            Threading.Thread.Sleep(10)
+            Threading.Thread.Sleep(0)
         Loop
     End Sub
 
