@@ -44,51 +44,59 @@ Public Class frmRegistryCleaner
             With Me.ObjMyClsScanReg
                 ' Each Case must match the item text from the designer exactly. An item renamed
                 ' there without a matching Case is skipped without notice. Scans run in the order
-                ' of the list, not the order of these Cases.
+                ' of the list, not the order of these Cases. Messages are pumped on the form's
+                ' thread, which owns the controls: pumped here, the scan thread would handle them.
                 Select Case IsCheckedScanItem.Item(i)
                     Case "Search invalid file and path values"
                         .StartScanErrorMessage("HKEY_CURRENT_USER")
-                        Application.DoEvents()
+                        Me.Invoke(New MethodInvoker(AddressOf Application.DoEvents))
                         .StartScanErrorMessage("HKEY_LOCAL_MACHINE")
-                        Application.DoEvents()
+                        Me.Invoke(New MethodInvoker(AddressOf Application.DoEvents))
                         .StartScanErrorMessage("HKEY_USER")
-                        Application.DoEvents()
+                        Me.Invoke(New MethodInvoker(AddressOf Application.DoEvents))
                     Case "Search invalid uninstall"
                         .StartScanUselessUninstall()
-                        Application.DoEvents()
+                        Me.Invoke(New MethodInvoker(AddressOf Application.DoEvents))
                     Case "Search invalid Class and file Type"
                         .StartScanErrClassAndFileRelation()
-                        Application.DoEvents()
+                        Me.Invoke(New MethodInvoker(AddressOf Application.DoEvents))
                     Case "Search invalid TypeLib"
                         .StartScanTypeLib()
-                        Application.DoEvents()
+                        Me.Invoke(New MethodInvoker(AddressOf Application.DoEvents))
                     Case "Search invalid CLSID"
                         .StartScanCLSID()
-                        Application.DoEvents()
+                        Me.Invoke(New MethodInvoker(AddressOf Application.DoEvents))
                     Case "Search invalid Dll file"
                         .StartScanUselessDll()
-                        Application.DoEvents()
+                        Me.Invoke(New MethodInvoker(AddressOf Application.DoEvents))
                     Case "Search invalid help and font"
                         .StartScanWinHelpErr()
-                        Application.DoEvents()
+                        Me.Invoke(New MethodInvoker(AddressOf Application.DoEvents))
                     Case "Search invalid message of startmenu"
                         .StartScanStartMeunErr()
-                        Application.DoEvents()
+                        Me.Invoke(New MethodInvoker(AddressOf Application.DoEvents))
                     Case "Search unnecessary Window theme"
                         .StartScanUselessWinColor()
-                        Application.DoEvents()
+                        Me.Invoke(New MethodInvoker(AddressOf Application.DoEvents))
                     Case "Search unnecessary mouse appearances"
                         .StartScanUselessMouseShape()
-                        Application.DoEvents()
+                        Me.Invoke(New MethodInvoker(AddressOf Application.DoEvents))
                 End Select
             End With
         Next
 
-        Me.clbSelectedItem.Enabled = True
-        Me.btnStart.Enabled = True
-        Me.btnStop.Enabled = False
+        ' On the form's thread, which owns the controls; a form closed meanwhile throws here, and
+        ' nothing is left to show.
+        Try
+            Me.Invoke(New MethodInvoker(Sub()
+                                            Me.clbSelectedItem.Enabled = True
+                                            Me.btnStart.Enabled = True
+                                            Me.btnStop.Enabled = False
 
-        Me.StatusBar1.Text = "Completed. " & Me.ScanResuslt
+                                            Me.StatusBar1.Text = "Completed. " & Me.ScanResuslt
+                                        End Sub))
+        Catch
+        End Try
     End Sub
 
     ''' <summary>
@@ -229,10 +237,12 @@ Public Class frmRegistryCleaner
                     If TmpFileInfo.Exists = False Or (TmpFileInfo.Length / 1024 / 1024) < 30 Then
                         Shell(Directory.GetParent(Environment.GetFolderPath(Environment.SpecialFolder.System)).ToString & "\regedit.exe /e """ & whichFile & """", AppWinStyle.NormalFocus, True)
                     End If
+                    ' Shell tells nothing of how regedit ended, so a missing file is the failure.
+                    If Not File.Exists(whichFile) Then Throw New FileNotFoundException("No backup was written.", whichFile)
                     ' The folder is stored, not the file, and Restore opens its dialog there.
                     MyClsRegConfig.WriteRegConfig("BackupRegPath", Path.GetDirectoryName(whichFile))
-                    ' This is reached only when both exports and the config write raise no
-                    ' exception.
+                    ' This is reached only when the exports leave the file, and neither they nor
+                    ' the config write raise an exception.
                     Me.blnRegBackuped = True
                     Me.StatusBar1.Text = "Backup Registry successfully!"
                     mvbx = MessageBox.Show("Backup Registry successfully, do you want to view the backup file?", "Finish", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
@@ -290,8 +300,8 @@ Public Class frmRegistryCleaner
     Private Sub frmRegistryCleaner_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Try
             ' When no scan was ever started, ScanThread is Nothing and the exception is swallowed
-            ' by the empty Catch.
-            If Me.ScanThread.ThreadState = ThreadState.Running Then
+            ' by the empty Catch. A scan waiting on the form's thread is alive but not Running.
+            If Me.ScanThread.IsAlive Then
                 Me.ScanThread.Abort()
                 Me.StatusBar1.Text = "Terminating thread..."
                 Application.DoEvents()

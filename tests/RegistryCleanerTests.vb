@@ -16,12 +16,15 @@ Public Class RegistryCleanerTests
     Private f As frmRegistryCleaner
 
     Public Sub New()
+        ' A scan that touches the form's controls from its own thread then throws.
+        Control.CheckForIllegalCrossThreadCalls = True
         Directory.CreateDirectory(Dir)
         File.WriteAllText(Here, "")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If f IsNot Nothing Then f.Close()
+        Control.CheckForIllegalCrossThreadCalls = False
         For i As Integer = Undo.Count - 1 To 0 Step -1
             Undo(i)()
         Next
