@@ -207,15 +207,14 @@ Module ScanDirAndFile
                                 If TypeFileExt(0) <> "~" Then
                                     If "." & TypeFileExt.ToLower = eachFileExt Then blnMeeted = True
                                 Else
-                                    ' Index 1 skips the dot that GetExtension keeps. A file with
-                                    ' no extension throws here and is caught.
-                                    If eachFileExt(1) = "~" Then blnMeeted = True
+                                    ' GetExtension keeps the dot; a file with no extension has "".
+                                    If eachFileExt.StartsWith(".~") Then blnMeeted = True
                                 End If
                             ElseIf TypeFileNameWithoutExtension <> "*" And TypeFileExt = "*" Then
                                 If TypeFileNameWithoutExtension(0) = "~" Then
                                     If eachFileNameWithoutExtension(0) = "~" Then blnMeeted = True
                                 Else
-                                    If TypeFileNameWithoutExtension = eachFileNameWithoutExtension.ToLower Then blnMeeted = True
+                                    If TypeFileNameWithoutExtension.ToLower = eachFileNameWithoutExtension.ToLower Then blnMeeted = True
                                 End If
                             ElseIf TypeFileNameWithoutExtension <> "*" And TypeFileExt <> "*" Then
                                 If strEachFileType.ToLower = Path.GetFileName(EachItem).ToLower Then blnMeeted = True

@@ -41,6 +41,8 @@ Public Class frmJunkCleaner
         Dim i As Integer
         For Each oneDrv In System.Environment.GetLogicalDrives
             If oneDrv.ToLower = "a:\" Then Continue For
+            ' A fresh row each drive, so a size lookup that throws leaves its cells empty.
+            ReDim DrvDsc(3)
             DrvTy = GetADriveType(oneDrv)
             ' These literals must match GetADriveType's return text exactly, or the drive is not
             ' listed.
@@ -256,11 +258,12 @@ Public Class frmJunkCleaner
             End If
         End With
         livScanFile.Refresh()
-        ' The message box appears only when at least one file reported failure.
-        If n = 0 Then
+        ' The message box appears only when at least one file reported failure. When nothing was
+        ' deleted, as after No or with no row checked, the counts are shown.
+        If n = 0 And i > 0 Then
             StatusBar1.Text = "The selected files have been deleted!"
         Else
-            MessageBox.Show(CStr(n) & " files not be deleted! Please close other application and try again.", "Deleting finished", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If n > 0 Then MessageBox.Show(CStr(n) & " files not be deleted! Please close other application and try again.", "Deleting finished", MessageBoxButtons.OK, MessageBoxIcon.Information)
             StatusBar1.Text = CStr(i) & " files deleted, and " & CStr(n) & " files not be deleted!"
         End If
         i = 0
