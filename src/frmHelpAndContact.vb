@@ -22,10 +22,10 @@ Public Class frmHelpAndContact
 
     Private Sub LinkLabel3_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel3.LinkClicked
         Try
-            ' Relative name, so it resolves against the current working directory; failures are
-            ' ignored.
-            System.Diagnostics.Process.Start("ASCHelp.chm")
+            ' Beside the program, whatever the working directory.
+            System.Diagnostics.Process.Start(Application.StartupPath & "\ASCHelp.chm")
         Catch
+            MessageBox.Show("Cannot open the help file!")
         End Try
     End Sub
 

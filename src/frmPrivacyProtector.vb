@@ -190,10 +190,10 @@ Public Class frmPrivacyProtector
 
     Private Sub btnHistoryViewer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHistoryViewer.Click
         Try
-            ' The program name is not a full path, and if it cannot be started nothing is shown to
-            ' the user.
-            System.Diagnostics.Process.Start("HistoryViewer.exe")
+            ' Beside this program, whatever the working directory.
+            System.Diagnostics.Process.Start(Application.StartupPath & "\HistoryViewer.exe")
         Catch
+            MessageBox.Show("Cannot start History Viewer!", "Fail", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

@@ -212,15 +212,16 @@ Public Class PrivacyProtectorTests
     End Sub
 
     <Fact>
-    Public Sub HistoryViewerStartsTheProgramInTheWorkingFolder()
+    Public Sub HistoryViewerStartsTheProgramBesideThisOne()
         Dim strMarker As String = Path.Combine(Path.GetTempPath, strTestValue & ".marker")
-        File.WriteAllText("HistoryViewer.exe", "#!/bin/sh" & vbLf & "touch '" & strMarker & "'" & vbLf)
+        Dim strViewer As String = Path.Combine(Application.StartupPath, "HistoryViewer.exe")
+        File.WriteAllText(strViewer, "#!/bin/sh" & vbLf & "touch '" & strMarker & "'" & vbLf)
         Try
-            Process.Start("chmod", "+x HistoryViewer.exe").WaitForExit()
+            Process.Start("chmod", "+x """ & strViewer & """").WaitForExit()
             Open().btnHistoryViewer.PerformClick()
             WaitFor(Function() File.Exists(strMarker), 10)
         Finally
-            File.Delete("HistoryViewer.exe")
+            File.Delete(strViewer)
             File.Delete(strMarker)
         End Try
     End Sub

@@ -133,14 +133,14 @@ Public Class StartTests
         Assert.Equal("Advanced System Cleaner 2.0.0.0" & Environment.NewLine & ainfo.Description & Environment.NewLine & ainfo.Copyright & Environment.NewLine & "Fenrinix Inc." & Environment.NewLine, f.lblSoftInfo.Text)
         WaitFor(Function() f.Opacity = 1, 5)
 
-        ' Help, website and buy link cannot open here; the mail link says so.
+        ' Help, website and buy link cannot open here; the help and mail links say so.
         Answering("OK", Sub()
                             ClickLink(f.LinkLabel3)
                             ClickLink(f.llWebsite)
                             ClickLink(f.llPurchase)
                             ClickLink(f.llContact)
                         End Sub)
-        Assert.Equal(New String() {"failed in sending email!"}, Shown.ToArray)
+        Assert.Equal(New String() {"Cannot open the help file!", "failed in sending email!"}, Shown.ToArray)
 
         Dim Opened As frmRegister = Nothing
         Dim t As New Timer With {.Interval = 50}
