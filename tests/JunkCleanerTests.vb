@@ -167,15 +167,7 @@ Public Class JunkCleanerTests
         ' and far fewer rows than the full scan's 1000 are listed.
         For Each round As Integer In {1, 2, 3}
             f.btnStart.PerformClick()
-            ' Stop is queued behind the rows of the scan, as a user's click is.
-            Threading.Tasks.Task.Run(Sub()
-                                         Do Until f.StatusBar1.Text.StartsWith("Analyzing ") And f.livScanFile.Items.Count > 0 : Threading.Thread.Sleep(1) : Loop
-                                         Threading.Thread.Sleep(300)
-                                         f.BeginInvoke(New MethodInvoker(AddressOf f.btnStart.PerformClick))
-                                     End Sub)
-            WaitFor(Function() Not Field(Of Threading.Thread)(f, "ScanThread").IsAlive)
-            Threading.Thread.Sleep(200)
-            Application.DoEvents()
+            StopWhenUnderWay(f, Function() f.StatusBar1.Text.StartsWith("Analyzing ") And f.livScanFile.Items.Count > 0, f.btnStart)
             Assert.StartsWith("Aborted. Total " & f.livScanFile.Items.Count & " Junk files.", f.StatusBar1.Text)
             Assert.InRange(f.livScanFile.Items.Count, 1, 500)
             Assert.True(f.btnStart.Text = "Start" And f.LivDrv.Enabled And f.btnOptions.Enabled)

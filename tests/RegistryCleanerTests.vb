@@ -107,15 +107,7 @@ Public Class RegistryCleanerTests
         ' fewer rows than the full scan's 1000 are listed.
         For Each round As Integer In {1, 2}
             f.btnStart.PerformClick()
-            ' Stop is queued behind the rows of the scan, as a user's click is.
-            Threading.Tasks.Task.Run(Sub()
-                                         Do Until f.livScanResult.Items.Count > 0 : Threading.Thread.Sleep(1) : Loop
-                                         Threading.Thread.Sleep(300)
-                                         f.BeginInvoke(New MethodInvoker(AddressOf f.btnStop.PerformClick))
-                                     End Sub)
-            WaitFor(Function() Not Field(Of Threading.Thread)(f, "ScanThread").IsAlive)
-            Threading.Thread.Sleep(100)
-            Application.DoEvents()
+            StopWhenUnderWay(f, Function() f.livScanResult.Items.Count > 0, f.btnStop)
             Assert.Equal("Aborted. Found " & f.livScanResult.Items.Count & " invalid keys!", f.StatusBar1.Text)
             Assert.InRange(f.livScanResult.Items.Count, 1, 500)
             Assert.True(f.btnStart.Enabled And Row(U) Is Nothing)

@@ -55,6 +55,21 @@ Module UI
         Loop
     End Sub
 
+    ''' <summary>
+    ''' Clicks the stop button 300 ms after the scan is under way, queued behind the rows of the
+    ''' scan as a user's click is, and waits until the form's scan thread has ended.
+    ''' </summary>
+    Public Sub StopWhenUnderWay(ByVal f As Form, ByVal underWay As Func(Of Boolean), ByVal stopButton As Button)
+        Threading.Tasks.Task.Run(Sub()
+                                     Do Until underWay() : Threading.Thread.Sleep(1) : Loop
+                                     Threading.Thread.Sleep(300)
+                                     f.BeginInvoke(New MethodInvoker(AddressOf stopButton.PerformClick))
+                                 End Sub)
+        WaitFor(Function() Not Field(Of Threading.Thread)(f, "ScanThread").IsAlive)
+        Threading.Thread.Sleep(200)
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Gets a private or friend member of a form, such as a control or a field.</summary>
     Public Function Field(Of T)(ByVal owner As Object, ByVal name As String) As T
         Dim tp As Type = owner.GetType
