@@ -184,7 +184,7 @@ Module ScanDirAndFile
 
         Private Sub ScanCurrentDirFile(ByVal strCurrentDirName As String, ByVal strFileFilter() As String, _
         ByVal strSkipFolder() As String, ByVal ScanInvalidShortcut As Boolean, ByVal Scan0Byte As Boolean)
-            Dim blnContinue As Boolean = True, blnMeeted As Boolean = False
+            Dim blnMeeted As Boolean = False
             For Each EachItem In Directory.GetFiles(strCurrentDirName, "*.*")
                 ShowStatus("Analyzing " & EachItem)
                 ' The filter, shortcut and zero-byte checks run independently, so one file can be
@@ -308,7 +308,6 @@ Module ScanDirAndFile
         ''' listed.
         ''' </summary>
         Private Sub ScanCurrentDirFile(ByVal strCurrentDirName As String, ByVal strFileFilter() As String)
-            Dim blnContinue As Boolean = True
             For Each EachItem In Directory.GetFiles(strCurrentDirName)
                 blnDoubleScan = False
                 ShowStatus("Analyzing " & EachItem)

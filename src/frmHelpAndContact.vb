@@ -48,11 +48,9 @@ Public Class frmHelpAndContact
     End Sub
 
     Private Sub llContact_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llContact.LinkClicked
-        Dim str As String
         ' The subject carries the version.
-        str = "mailto:support@vendor.example?subject=I am the user of Advanced System Cleaner " + ainfo.Version
         Try
-            System.Diagnostics.Process.Start(str)
+            System.Diagnostics.Process.Start("mailto:support@vendor.example?subject=I am the user of Advanced System Cleaner " + ainfo.Version)
         Catch
             MessageBox.Show("failed in sending email!")
         End Try

@@ -22,7 +22,6 @@ Public Class frmJunkCleaner
     'Form Load
     ' ====================================================================================
     Private Sub frmJunkCleaner_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim ObjLVI As ListViewItem
         ' The scan class reaches this form through this shared field, so it must be set before any
         ' scan starts.
         ScanDirAndFile.MyClsScanDirAndFile.ofrmJC = Me
@@ -38,7 +37,6 @@ Public Class frmJunkCleaner
         Dim DrvTy As String
         Dim oneDrv As String
         Dim oneLVI As ListViewItem
-        Dim i As Integer
         For Each oneDrv In System.Environment.GetLogicalDrives
             If oneDrv.ToLower = "a:\" Then Continue For
             ' A fresh row each drive, so a size lookup that throws leaves its cells empty.
@@ -66,27 +64,22 @@ Public Class frmJunkCleaner
         Next
     End Sub
 
-    Dim ObjLVI As ListViewItem
-
     Protected Function CalResultShow() As String
-        Dim totalByte As Double
-        Dim totalInKK As String
+        Dim totalKB As Double
         For i = 0 To livScanFile.Items.Count - 1
             Try
                 ' Column 1 holds the size in KB as text. Rows that fail to convert add nothing.
                 ' For example, "1.5" and "2" total 3.5.
-                totalByte += CType(livScanFile.Items(i).SubItems(1).Text, Double)
+                totalKB += CType(livScanFile.Items(i).SubItems(1).Text, Double)
             Catch
             End Try
         Next
         ' For example, 1234.5 formats as "1,234.50".
-        totalInKK = Format(CType(totalByte, Double), "###,###,##0.00")
-        Return "Total " & livScanFile.Items.Count & " Junk files. You will save " & totalInKK & "KB disk space."
+        Return "Total " & livScanFile.Items.Count & " Junk files. You will save " & Format(totalKB, "###,###,##0.00") & "KB disk space."
     End Function
 
     Private Sub btnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart.Click
 
-        Dim blnTrue As Boolean = True
         ' The button caption doubles as the scan state, so the literals "Start" and "Stop" must
         ' match the captions set here.
         If btnStart.Text = "Start" Then
@@ -106,7 +99,7 @@ Public Class frmJunkCleaner
             Else
                 ' Pumps messages while the flag stays set, so the form keeps responding, and
                 ' aborts the scan thread only once the flag clears.
-                Do While ObjMyClsScanDirAndFile.blnAdding = blnTrue
+                Do While ObjMyClsScanDirAndFile.blnAdding
                     Application.DoEvents()
                 Loop
                 ScanThread.Abort()
