@@ -28,8 +28,8 @@ Public Class frmPrivacyProtector
             ' A group is checked only when every one of its entries is checked.
             eachItem.Checked = eachItemCheckState
         Next
-        btnClean.Enabled = blnCheckedAll() '--- disable if no items checked
-        If blnCheckedAll() = False Then
+        btnClean.Enabled = blnAnyChecked() '--- disable if no items checked
+        If blnAnyChecked() = False Then
             btnSelectAll.Text = "Select All"
         Else
             btnSelectAll.Text = "Unselect All"
@@ -89,12 +89,10 @@ Public Class frmPrivacyProtector
     End Sub
 
     ''' <summary>
-    ''' This returns True when at least one row, group or entry, is checked, not only when all are.
+    ''' True when at least one row, group or entry, is checked.
     ''' </summary>
-    Private Function blnCheckedAll() As Boolean
-        'Count the number of checked items
-        Dim intCountCheckedItems As Byte = TreeListView1.CheckedItems.Length
-        If intCountCheckedItems = 0 Then
+    Private Function blnAnyChecked() As Boolean
+        If TreeListView1.CheckedItems.Length = 0 Then
             Return False
         Else
             Return True
@@ -102,8 +100,8 @@ Public Class frmPrivacyProtector
     End Function
 
     Private Sub TreeListView1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeListView1.MouseUp
-        btnClean.Enabled = blnCheckedAll() '--- disable if no items checked
-        If blnCheckedAll() = False Then
+        btnClean.Enabled = blnAnyChecked() '--- disable if no items checked
+        If blnAnyChecked() = False Then
             btnSelectAll.Text = "Select All"
         Else
             btnSelectAll.Text = "Unselect All"
@@ -230,7 +228,7 @@ Public Class frmPrivacyProtector
             Next
             btnSelectAll.Text = "Select All"
         End If
-        btnClean.Enabled = blnCheckedAll() '--- disable if no items checked
+        btnClean.Enabled = blnAnyChecked() '--- disable if no items checked
         btnExpandAll.Text = "Collapse All"
     End Sub
 

@@ -38,15 +38,15 @@ Public Class frmRegistryCleaner
     '*******************************************************************************************************
     Private Sub StartScanReg()
         Dim i As Integer
-        Dim IsCheckedScanItem As CheckedListBox.CheckedItemCollection = Me.clbSelectedItem.CheckedItems
+        Dim CheckedScanItems As CheckedListBox.CheckedItemCollection = Me.clbSelectedItem.CheckedItems
 
-        For i = 0 To IsCheckedScanItem.Count - 1
+        For i = 0 To CheckedScanItems.Count - 1
             With Me.ObjMyClsScanReg
                 ' Each Case must match the item text from the designer exactly. An item renamed
                 ' there without a matching Case is skipped without notice. Scans run in the order
                 ' of the list, not the order of these Cases. Messages are pumped on the form's
                 ' thread, which owns the controls: pumped here, the scan thread would handle them.
-                Select Case IsCheckedScanItem.Item(i)
+                Select Case CheckedScanItems.Item(i)
                     Case "Search invalid file and path values"
                         .StartScanErrorMessage("HKEY_CURRENT_USER")
                         Me.Invoke(New MethodInvoker(AddressOf Application.DoEvents))
@@ -127,8 +127,6 @@ Public Class frmRegistryCleaner
     '停止扫描注册表
     '*******************************************************************************************************
     Private Sub btnStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStop.Click
-        Dim blnIsAddingItems As Boolean = True
-
         ' Stop before any Start does nothing.
         If Me.ScanThread Is Nothing Then Exit Sub
 
@@ -138,7 +136,7 @@ Public Class frmRegistryCleaner
 
             ' Abort is held off while the scanner reports it is adding a result row. The loop
             ' keeps pumping messages while it waits.
-            While Me.ObjMyClsScanReg.blnAdding = blnIsAddingItems
+            While Me.ObjMyClsScanReg.blnAdding
                 Application.DoEvents()
             End While
 
@@ -178,13 +176,13 @@ Public Class frmRegistryCleaner
     '删除选择的无效注册表
     '*******************************************************************************************************
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
-        Dim mvbx As DialogResult
+        Dim dlgResult As DialogResult
 
         ' The prompt appears only while no backup has succeeded since the form loaded. Answering
         ' No, or cancelling the save dialog, still goes on to delete.
         If Me.blnRegBackuped = False Then
-            mvbx = MessageBox.Show("It is very important to create a Backup of the Registry, do you want to create it?", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
-            If mvbx = DialogResult.Yes Then
+            dlgResult = MessageBox.Show("It is very important to create a Backup of the Registry, do you want to create it?", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
+            If dlgResult = DialogResult.Yes Then
                 Me.btnBackupRegistry_Click(sender, e)
                 Application.DoEvents()
             End If
@@ -207,7 +205,7 @@ Public Class frmRegistryCleaner
     Private Sub btnBackupRegistry_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackupRegistry.Click
         Dim whichFile As String
         Dim TmpFileInfo As FileInfo
-        Dim mvbx As DialogResult
+        Dim dlgResult As DialogResult
 
         With Me.sfdBackupReg
             .FileName = "BackupRegistry"
@@ -245,8 +243,8 @@ Public Class frmRegistryCleaner
                     ' the config write raise an exception.
                     Me.blnRegBackuped = True
                     Me.StatusBar1.Text = "Backup Registry successfully!"
-                    mvbx = MessageBox.Show("Backup Registry successfully, do you want to view the backup file?", "Finish", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
-                    If mvbx = DialogResult.Yes Then
+                    dlgResult = MessageBox.Show("Backup Registry successfully, do you want to view the backup file?", "Finish", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
+                    If dlgResult = DialogResult.Yes Then
                         System.Diagnostics.Process.Start(Path.GetDirectoryName(whichFile))
                     End If
                 Catch ex As Exception
