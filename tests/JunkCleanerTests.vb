@@ -7,7 +7,7 @@ Public Class JunkCleanerTests
     Implements IDisposable
     Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
-    Private ReadOnly Root As String = Path.Combine(Path.GetTempPath, "asc_junk2_" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly Root As String = Path.Combine(Path.GetTempPath, "asc_junk_" & Guid.NewGuid.ToString("N"))
     ' The program reads Config.ini beside the running exe, which here is the test host.
     Private ReadOnly Ini As String = Path.Combine(Application.StartupPath, "Config.ini")
     Private ReadOnly OldIni() As Byte
